@@ -17,7 +17,6 @@ Public Class PreviewScreenTests
             SessionStateUtility.AddHttpSessionStateToContext(context, New HttpSessionStateContainer("test", session, Nothing, 20, True, HttpCookieMode.UseCookies, SessionStateMode.InProc, False))
         End If
         page.ProcessRequest(context)
-        context.Response.Flush()
         Return output.ToString()
     End Function
 
