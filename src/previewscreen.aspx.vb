@@ -40,8 +40,7 @@ Namespace ASP
 
         <DebuggerNonUserCode>
         Private Function __BuildControl__control2() As LiteralControl
-            Dim literal As New LiteralControl(vbCrLf & vbCrLf & "<!DOCTYPE html>" & vbCrLf & vbCrLf & "<html lang=""en"">" & vbCrLf)
-            Return literal
+            Return New LiteralControl(vbCrLf & vbCrLf & "<!DOCTYPE html>" & vbCrLf & vbCrLf & "<html lang=""en"">" & vbCrLf)
         End Function
 
         <DebuggerNonUserCode>
@@ -69,8 +68,7 @@ Namespace ASP
 
         <DebuggerNonUserCode>
         Private Function __BuildControl__control7() As LiteralControl
-            Dim literal As New LiteralControl("Password Reset Portal Preview")
-            Return literal
+            Return New LiteralControl("Password Reset Portal Preview")
         End Function
 
         <DebuggerNonUserCode>
@@ -183,8 +181,7 @@ Namespace ASP
 
         <DebuggerNonUserCode>
         Private Function __BuildControl__control12() As LiteralControl
-            Dim literal As New LiteralControl(vbCrLf & vbTab & "<body class=""login-form page-login-image"">" & vbCrLf & "        ")
-            Return literal
+            Return New LiteralControl(vbCrLf & vbTab & "<body class=""login-form page-login-image"">" & vbCrLf & "        ")
         End Function
 
         <DebuggerNonUserCode>
@@ -213,8 +210,7 @@ Namespace ASP
 
         <DebuggerNonUserCode>
         Private Function __BuildControl__control13() As LiteralControl
-            Dim literal As New LiteralControl(vbCrLf & vbTab & "</body>" & vbCrLf & "</html>" & vbCrLf)
-            Return literal
+            Return New LiteralControl(vbCrLf & vbTab & "</body>" & vbCrLf & "</html>" & vbCrLf)
         End Function
 
         <DebuggerNonUserCode>
